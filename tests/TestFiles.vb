@@ -1,0 +1,25 @@
+''' <summary>Inputs that the tests make for themselves: temporary folders, .dlt files, layouts.</summary>
+Public Module TestFiles
+
+    Public Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "pld-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    Public Function WriteDlt(xml As XElement) As String
+        Dim dltPath = Path.Combine(NewFolder(), "stage.dlt")
+        xml.Save(dltPath)
+        Return dltPath
+    End Function
+
+    ''' <summary>A surface of the given output with one section per DST.</summary>
+    Public Function Surface(name As String, output As String, ParamArray dsts As Rectangle()) As SurfaceLayout
+        Dim s As New SurfaceLayout With {.SurfaceName = name, .RenderToOutput = output}
+        For Each d In dsts
+            s.Sections.Add(New LayoutSection With {.Dst = d})
+        Next
+        Return s
+    End Function
+
+End Module
