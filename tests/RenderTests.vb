@@ -3,9 +3,7 @@ Public Class RenderTests
     <Fact>
     Public Sub RenderAll_WritesOnePngPerOutputOfItsPixelSize()
         Dim folder = NewFolder()
-        Dim side = Surface("Side", "Side", New Rectangle(0, 0, 100, 100))
-        side.Selected = False
-        Dim outputs = OutputInfo.Build({Surface("Wall", "Main", New Rectangle(0, 0, 640, 360)), side})
+        Dim outputs = MainAndUnselectedSide(New Rectangle(0, 0, 640, 360))
         outputs(0).PixelSize = New Size(320, 200)
         Dim settings As New SessionSettings With {.OutputFolder = folder, .DrawGrid = True}
 

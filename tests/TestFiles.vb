@@ -22,4 +22,11 @@ Public Module TestFiles
         Return s
     End Function
 
+    ''' <summary>Output "Main" with one surface drawing into dst, and output "Side" whose one surface is not selected.</summary>
+    Public Function MainAndUnselectedSide(dst As Rectangle) As List(Of OutputInfo)
+        Dim side = Surface("Side", "Side", New Rectangle(0, 0, 100, 100))
+        side.Selected = False
+        Return OutputInfo.Build({Surface("Wall", "Main", dst), side})
+    End Function
+
 End Module
