@@ -14,7 +14,7 @@ Public NotInheritable Class LayoutRenderer
     Private Const LabelPadding As Single = 5.0F
     Private Const LabelMargin As Single = 4.0F
     ' Label text is sized in canvas pixels: reference point (RefFontPx -> MinFontPx)
-    ' for readability, never below MinFontPx (~6.4 pt).
+    ' for readability, never below MinFontPx (6 pt at the bitmap's 96 DPI).
     Private Const MinFontPx As Single = 8.0F
     Private Const RefFontPx As Single = 20.0F
 
