@@ -17,7 +17,7 @@ Public Class frmOutputSizes
 
         _outputs = outputs
 
-        Me.Text = String.Format("{0} - Output sizes", "Pixel Layout Diagram")
+        Me.Text = String.Format("{0} - Output sizes", AppTitle)
         lblIntro.Text = String.Format("{0}: {1} RenderToOutput name(s) found.",
                                       IO.Path.GetFileName(dltPath), outputs.Count) & Environment.NewLine &
                         "Enter the pixel size of each output. Values start at the extent of its DST rectangles."
@@ -123,7 +123,7 @@ Public Class frmOutputSizes
         dgvOutputs.CurrentCell = cell
         MessageBox.Show(Me, String.Format("{0} of '{1}' must be a whole number from 1 to {2}.",
                                           col.HeaderText, row.Cells(colOutput.Index).Value, MaxPixels),
-                        "Pixel Layout Diagram", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Return False
     End Function
 End Class

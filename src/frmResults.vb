@@ -17,7 +17,7 @@ Public Class frmResults
         InitializeComponent()
         _results = results
         _folder = folder
-        Text = $"Pixel Layout Diagram - {Path.GetFileName(dltPath)}"
+        Text = $"{AppTitle} - {Path.GetFileName(dltPath)}"
     End Sub
     ''' <summary>
     ''' Defaults to Close, so closing with the title bar or Esc reports Close.

@@ -14,7 +14,7 @@ Public Class frmSurfaces
 
         _outputs = outputs
         _settings = settings
-        Me.Text = String.Format("{0} - Surfaces", "Pixel Layout Diagram")
+        Me.Text = String.Format("{0} - Surfaces", AppTitle)
         lblIntro.Text = String.Format("{0}: tick the surfaces to include. One PNG is drawn per RenderToOutput;", Path.GetFileName(dltPath)) & Environment.NewLine &
                         "a sliced surface shows each of its sections at its DST position. The swatch is the colour used in the drawing."
         lvSurfaces.SmallImageList = _swatches
@@ -117,13 +117,13 @@ Public Class frmSurfaces
 
     Private Sub btnGenerate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGenerate.Click
         If lvSurfaces.CheckedItems.Count = 0 Then
-            MessageBox.Show(Me, "Tick at least one surface.", "Pixel Layout Diagram", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(Me, "Tick at least one surface.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
 
         Dim folder As String = txtFolder.Text.Trim()
         If folder = "" Then
-            MessageBox.Show(Me, "Choose a folder for the PNG files.", "Pixel Layout Diagram", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(Me, "Choose a folder for the PNG files.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
 
@@ -132,7 +132,7 @@ Public Class frmSurfaces
             ' warning and keeps the dialog open.
             Directory.CreateDirectory(folder)
         Catch ex As Exception
-            MessageBox.Show(Me, String.Format("Cannot use folder '{0}':{1}{2}", folder, Environment.NewLine, ex.Message), "Pixel Layout Diagram", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(Me, String.Format("Cannot use folder '{0}':{1}{2}", folder, Environment.NewLine, ex.Message), AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End Try
 
