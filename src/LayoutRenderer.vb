@@ -374,24 +374,24 @@ Public NotInheritable Class LayoutRenderer
             Dim size As SizeF = MeasureBlock(g, fmt, candidate, RefFontPx)
             Dim factor As Single = Math.Min(usableWidth / size.Width,
                                             usableHeight / size.Height)
-            Dim pt As Single = Math.Min(maxFontPx, RefFontPx * factor)
+            Dim px As Single = Math.Min(maxFontPx, RefFontPx * factor)
 
             ' A one-line block is always accepted, even when it only fits below the minimum
             ' size. Its size is then raised to MinFontPx and the overflow is cut off by the
             ' clip in DrawLabel. Larger blocks below the minimum lose their last line and are
             ' tried again.
-            If Not (pt < MinFontPx) OrElse count <= 1 Then
-                pt = Math.Max(MinFontPx, pt)
-                Dim measured As SizeF = MeasureBlock(g, fmt, candidate, pt)
+            If Not (px < MinFontPx) OrElse count <= 1 Then
+                px = Math.Max(MinFontPx, px)
+                Dim measured As SizeF = MeasureBlock(g, fmt, candidate, px)
                 ' Shrinks in 5 % steps because text width does not scale exactly linearly with
                 ' font size. Math.Max ends the loop once MinFontPx is reached, even if the
                 ' block still does not fit.
-                While pt > MinFontPx AndAlso
+                While px > MinFontPx AndAlso
                       (measured.Width > usableWidth OrElse measured.Height > usableHeight)
-                    pt = Math.Max(MinFontPx, pt * 0.95F)
-                    measured = MeasureBlock(g, fmt, candidate, pt)
+                    px = Math.Max(MinFontPx, px * 0.95F)
+                    measured = MeasureBlock(g, fmt, candidate, px)
                 End While
-                fontPx = pt
+                fontPx = px
                 Return candidate
             End If
         Next
@@ -439,11 +439,10 @@ Public NotInheritable Class LayoutRenderer
 
         If Not Collides(center, placed) Then Return center
 
-        Dim margin As Single = LabelMargin
-        Dim minX As Single = area.X + margin
-        Dim maxX As Single = area.Right - margin - size.Width
-        Dim minY As Single = area.Y + margin
-        Dim maxY As Single = area.Bottom - margin - size.Height
+        Dim minX As Single = area.X + LabelMargin
+        Dim maxX As Single = area.Right - LabelMargin - size.Width
+        Dim minY As Single = area.Y + LabelMargin
+        Dim maxY As Single = area.Bottom - LabelMargin - size.Height
 
         ' No room for the box inside the piece: keep the center.
         If maxX < minX OrElse maxY < minY Then Return center
@@ -454,15 +453,15 @@ Public NotInheritable Class LayoutRenderer
         ' Example: area height 200, box 40, margin 4. The rows relative to the top are 80,
         ' 124, 36, then 4 and 156 for the edges. The 1000 limit is a hard cap on the loop.
         Dim rows As New List(Of Single)() From {y}
-        Dim step_ As Single = size.Height + LabelMargin
+        Dim rowStep As Single = size.Height + LabelMargin
         For i As Integer = 1 To 1000
             Dim added As Boolean = False
-            If y + i * step_ <= maxY Then
-                rows.Add(y + i * step_)
+            If y + i * rowStep <= maxY Then
+                rows.Add(y + i * rowStep)
                 added = True
             End If
-            If y - i * step_ >= minY Then
-                rows.Add(y - i * step_)
+            If y - i * rowStep >= minY Then
+                rows.Add(y - i * rowStep)
                 added = True
             End If
             If Not added Then Exit For
