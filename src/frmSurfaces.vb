@@ -25,21 +25,21 @@ Public Class frmSurfaces
         lvSurfaces.Items.Clear()
         lvSurfaces.Groups.Clear()
 
-        For Each op As OutputInfo In _outputs
-            Dim group As New ListViewGroup(op.Name, String.Format("{0}   ({1} px)", op.Name, Formatting.FormatSize(op.PixelSize)))
+        For Each output As OutputInfo In _outputs
+            Dim group As New ListViewGroup(output.Name, String.Format("{0}   ({1} px)", output.Name, Formatting.FormatSize(output.PixelSize)))
             lvSurfaces.Groups.Add(group)
 
-            For Each sl As SurfaceLayout In op.Surfaces
-                Dim image As String = sl.Index.ToString()
+            For Each sl As SurfaceLayout In output.Surfaces
+                Dim imageKey As String = sl.Index.ToString()
                 ' The same surface index can appear under several outputs, so each index gets one
                 ' swatch that all its rows share.
-                If Not _swatches.Images.ContainsKey(image) Then
-                    _swatches.Images.Add(image, MakeSwatch(LayoutRenderer.SurfaceColor(sl.Index)))
+                If Not _swatches.Images.ContainsKey(imageKey) Then
+                    _swatches.Images.Add(imageKey, MakeSwatch(LayoutRenderer.SurfaceColor(sl.Index)))
                 End If
 
                 ' Tag carries the SurfaceLayout back to StoreChoices. Checked starts from
                 ' Selected, so ticks survive going back and returning.
-                Dim item As New ListViewItem(sl.DisplayName, image, group) With {.Tag = sl, .Checked = sl.Selected}
+                Dim item As New ListViewItem(sl.DisplayName, imageKey, group) With {.Tag = sl, .Checked = sl.Selected}
                 item.SubItems.Add(sl.OutputName)
                 item.SubItems.Add(Formatting.FormatSize(sl.SurfaceSize))
                 item.SubItems.Add(sl.Sections.Count.ToString())
